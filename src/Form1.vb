@@ -776,7 +776,11 @@ Public Class Form1
     End Sub
 
     Private Sub ToolStripStatusLabel2_Click(sender As Object, e As EventArgs) Handles ToolStripStatusLabel2.Click
-        System.Diagnostics.Process.Start("http://welnodor.example/")
+        Try
+            System.Diagnostics.Process.Start("http://welnodor.example/")
+        Catch ' Mono cannot open a web address by itself; the desktop's opener can
+            System.Diagnostics.Process.Start("xdg-open", "http://welnodor.example/")
+        End Try
     End Sub
 
 End Class
