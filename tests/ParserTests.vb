@@ -1,0 +1,24 @@
+' The receive parser in Form1.bkgWorker_DoWork: packets that must be counted as errors and not
+' evaluated. A test writes them on the stand-in's end of the line, as a transmitter would send them.
+Public Class ParserTests
+
+    ' An RC_CONFIG packet with TX_ID 9 9 9, MIN_VBAT 100 and IS_CALIB 1; its checksum is 98.
+    <Theory>
+    <InlineData(&H3E, 99)>
+    <InlineData(&H21, 98)>
+    Public Sub BadChecksumOrErrorHeader_CountsAnErrorAndChangesNothing(direction As Byte, checksum As Byte)
+        Using line As New StandIn("128", "128", "128", "128", "74")
+            Dim form As Form1 = Connect(line)
+            Pump(Function() form.labPacketCrc.Text = "0" AndAlso CInt(form.labPacketReceiv.Text) > 0)
+            Using transmitter As New FileStream(line.Line, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+                transmitter.Write({&H24, &H4D, direction, 5, 11, 9, 9, 9, 100, 1, checksum}, 0, 11)
+            End Using
+            Pump(Function() form.labPacketCrc.Text = "1")
+            Assert.Equal({1, 2, 3}, DatasetConfig.TX_ID)
+            Assert.False(DatasetConfig.IS_CALIB)
+            Assert.Equal("1 2 3 6.6", TxConfig(form))
+            Disconnect(form)
+        End Using
+    End Sub
+
+End Class
