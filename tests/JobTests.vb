@@ -54,14 +54,17 @@ Public Class JobTests
         End Using
     End Sub
 
-    <Fact>
-    Public Sub LiveData_ShowsSticksBatteryLampsAndCounters()
-        Using line As New StandIn("0", "128", "255", "64", "74")
+    ' The stand-in's MIN_VBAT is 66: the Low Bat lamp lights at it, not above it.
+    <Theory>
+    <InlineData("74", "7.4 volts", False)>
+    <InlineData("66", "6.6 volts", True)>
+    Public Sub LiveData_ShowsSticksBatteryLampsAndCounters(battery As String, shown As String, lowBat As Boolean)
+        Using line As New StandIn("0", "128", "255", "64", battery)
             Dim form As Form1 = Connect(line)
             Dim bars = form.Panel1.Controls.OfType(Of FalconControl)().Select(Function(r) r.barVal)
             Pump(Function() bars.Select(Function(b) b.Value).SequenceEqual({0, 502, 1000, 251}))
-            Pump(Function() form.labBat.Text = "7.4 volts")
-            Assert.False(form.LampBat.IndicatorColor)
+            Pump(Function() form.labBat.Text = shown)
+            Assert.Equal(lowBat, form.LampBat.IndicatorColor)
             Assert.Equal("Err Cal", form.LampCal.Text)
             Dim received As Integer = CInt(form.labPacketReceiv.Text)
             Pump(Function() CInt(form.labPacketReceiv.Text) > received AndAlso CInt(form.labPacketSend.Text) > received)
