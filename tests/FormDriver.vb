@@ -15,14 +15,14 @@ Public Class StandIn
     Private ReadOnly pair As Process
     Private ReadOnly transmitter As Process
 
-    ''' <summary>With no arguments, nothing answers on the pair.</summary>
-    Public Sub New(ParamArray args() As String)
+    ''' <summary>args are the stand-in's stick and battery bytes; with answering False, nothing answers on the pair.</summary>
+    Public Sub New(Optional args As String = "", Optional answering As Boolean = True)
         pair = Process.Start("socat", $"pty,link={Port},raw,echo=0 pty,link={Line},raw,echo=0")
         Pump(Function() File.Exists(Port) AndAlso File.Exists(Line))
-        If args.Length = 0 Then Return
+        If Not answering Then Return
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FalconTx.exe")
         transmitter = New Process()
-        transmitter.StartInfo = New ProcessStartInfo("mono", $"""{exe}"" {Line} {String.Join(" ", args)}") With {
+        transmitter.StartInfo = New ProcessStartInfo("mono", $"""{exe}"" {Line} {args}") With {
             .UseShellExecute = False, .RedirectStandardError = True}
         AddHandler transmitter.ErrorDataReceived, Sub(s, e)
                                                       If e.Data Is Nothing Then Return

@@ -14,7 +14,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub Connect_FillsTheWindowWithTheTransmittersSettings()
-        Using line As New StandIn("128", "128", "128", "128", "74")
+        Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             Assert.Equal("Disconnect", form.btnSerialPortConnect.Text)
             Assert.True(form.btnWriteSettings.Enabled AndAlso form.btnCalibration.Enabled)
@@ -28,7 +28,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub Connect_WithNothingAnswering_SaysSoAndStaysDisconnected()
-        Using line As New StandIn()
+        Using line As New StandIn(answering:=False)
             Dim form As Form1 = Connect(line)
             Assert.Equal({"Error device not responding"}, Dialogs)
             Assert.Equal("Connect", form.btnSerialPortConnect.Text)
@@ -40,7 +40,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub Disconnect_StoresThePortForTheNextStart()
-        Using line As New StandIn("128", "128", "128", "128", "74")
+        Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             Global.Welnodor.My.Settings.SerialPort = ""
             form.btnSerialPortConnect.PerformClick()
@@ -59,7 +59,7 @@ Public Class JobTests
     <InlineData("74", "7.4 volts", False)>
     <InlineData("66", "6.6 volts", True)>
     Public Sub LiveData_ShowsSticksBatteryLampsAndCounters(battery As String, shown As String, lowBat As Boolean)
-        Using line As New StandIn("0", "128", "255", "64", battery)
+        Using line As New StandIn("0 128 255 64 " & battery)
             Dim form As Form1 = Connect(line)
             Dim bars = form.Panel1.Controls.OfType(Of FalconControl)().Select(Function(r) r.barVal)
             Pump(Function() bars.Select(Function(b) b.Value).SequenceEqual({0, 502, 1000, 251}))
@@ -74,7 +74,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub ReadSettings_ShowsWhatTheTransmitterHolds()
-        Using line As New StandIn("128", "128", "128", "128", "74")
+        Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             form.nudID0.Value = 200
             form.Panel1.Controls.OfType(Of FalconControl)()(2).nudEPH.Value = 30
@@ -86,7 +86,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub WriteSettings_ReadsBackEveryValueNegativesIncluded()
-        Using line As New StandIn("128", "128", "128", "128", "74")
+        Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             Dim rows = form.Panel1.Controls.OfType(Of FalconControl)().ToList()
             For i As Integer = 0 To 3
@@ -119,7 +119,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub LoadDefaults_BringsBackTheTransmittersDefaults()
-        Using line As New StandIn("128", "128", "128", "128", "74")
+        Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             form.Panel1.Controls.OfType(Of FalconControl)()(1).nudDUAL.Value = 40
             form.nudID1.Value = 99
@@ -133,7 +133,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub Calibration_SendsTheThreeStepsAndMarksTheTransmitterCalibrated()
-        Using line As New StandIn("128", "128", "128", "128", "74")
+        Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             Pump(Function() form.LampCal.Text = "Err Cal")
             AnswerDialogs()

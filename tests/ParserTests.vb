@@ -7,7 +7,7 @@ Public Class ParserTests
     <InlineData(&H3E, 99)>
     <InlineData(&H21, 98)>
     Public Sub BadChecksumOrErrorHeader_CountsAnErrorAndChangesNothing(direction As Byte, checksum As Byte)
-        Using line As New StandIn("128", "128", "128", "128", "74")
+        Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             Pump(Function() form.labPacketCrc.Text = "0" AndAlso CInt(form.labPacketReceiv.Text) > 0)
             Using transmitter As New FileStream(line.Line, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
