@@ -497,13 +497,14 @@ Public Class Form1
 
     Private Sub btnLoadDefault_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnLoadDefault.Click
         TimerRefresh.Stop()
+        cmd = 0
         RCSPquery(RC_RESET_CONF)
         RCSPquery(RC_EEPROM_WRITE)
-        cmd = 0
         ' This blocks the UI thread until the worker parses a reply whose command byte is
-        ' RC_EEPROM_WRITE. There is no time limit on the wait.
+        ' RC_EEPROM_WRITE, for at most 2 seconds.
+        Dim waitUntil As Date = Date.Now.AddSeconds(2)
         Do
-        Loop Until cmd = RC_EEPROM_WRITE
+        Loop Until cmd = RC_EEPROM_WRITE OrElse Date.Now > waitUntil
         RCSPquery(RC_DSCHANNELS)
         RCSPquery(RC_CONFIG)
 

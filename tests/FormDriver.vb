@@ -13,7 +13,8 @@ Public Class StandIn
     ' What the stand-in took, a line each: "command payload...".
     Public ReadOnly Requests As New List(Of String)
     Private ReadOnly pair As Process
-    Private ReadOnly transmitter As Process
+    ' A test can end it to leave the line silent.
+    Public ReadOnly Transmitter As Process
 
     ''' <summary>args are the stand-in's stick and battery bytes; with answering False, nothing answers on the pair.</summary>
     Public Sub New(Optional args As String = "", Optional answering As Boolean = True)
@@ -41,7 +42,7 @@ Public Class StandIn
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If transmitter IsNot Nothing Then transmitter.Kill()
+        If transmitter IsNot Nothing AndAlso Not transmitter.HasExited Then transmitter.Kill()
         pair.Kill()
         pair.WaitForExit()
     End Sub

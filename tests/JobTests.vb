@@ -132,6 +132,25 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub LoadDefaults_WithTheTransmitterSilent_GivesUpAndLeavesTheWindowUsable()
+        Using line As New StandIn()
+            Dim form As Form1 = Connect(line)
+            line.Transmitter.Kill()
+            line.Transmitter.WaitForExit()
+            ' Should the wait have no end, this late answer ends it, and the time fails the test.
+            Dim lateAnswer As Threading.Tasks.Task = Threading.Tasks.Task.Delay(8000).ContinueWith(
+                Sub() File.WriteAllBytes(line.Line, {&H24, &H4D, &H3E, 0, 22, 22}))
+            Dim clicked As Date = Date.Now
+            form.btnLoadDefault.PerformClick()
+            Assert.True(Date.Now < clicked.AddSeconds(5), "Load Defaults did not return")
+            form.btnSerialPortConnect.PerformClick()
+            Assert.Equal("Connect", form.btnSerialPortConnect.Text)
+            form.Close()
+            lateAnswer.Wait()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Calibration_SendsTheThreeStepsAndMarksTheTransmitterCalibrated()
         Using line As New StandIn()
             Dim form As Form1 = Connect(line)
