@@ -349,6 +349,12 @@ Public Class Form1
         ' FastCount starts at 50, so the first tick also asks for the battery. After that the
         ' battery query goes out every 51st tick, about every 2.55 s at the 50 ms interval.
         Static FastCount As Byte = 50
+        ' The worker ends when the port cannot be read, and nothing arrives after that.
+        If bSerialError Then
+            btnSerialPortConnect_Click(sender, e)
+            MessageBox.Show(Me, "Please check that your USB cable is still connected.", "Error reading COM port", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End If
         RCSPquery(RC_RAW_CHANNELS)
         If FastCount >= 50 Then
             FastCount = 0

@@ -21,4 +21,21 @@ Public Class ParserTests
         End Using
     End Sub
 
+    ' Channel 4 is one the transmitter does not have: the worker cannot evaluate the packet and
+    ' ends, so the window must not stay connected with nothing arriving.
+    <Fact>
+    Public Sub PacketTheWorkerCannotEvaluate_EndsTheConnectionAndSaysSo()
+        Using line As New StandIn()
+            Dim form As Form1 = Connect(line)
+            Pump(Function() CInt(form.labPacketReceiv.Text) > 0)
+            Using transmitter As New FileStream(line.Line, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+                transmitter.Write({&H24, &H4D, &H3E, 14, 13, 4, 0, 0, 0, 0, 0, 0, 0, 100, 0, 100, 100, 0, 0, 99}, 0, 20)
+            End Using
+            Pump(Function() form.btnSerialPortConnect.Text = "Connect")
+            Assert.Equal({"Error reading COM port"}, Dialogs)
+            Assert.False(form.btnReadSettings.Enabled)
+            form.Close()
+        End Using
+    End Sub
+
 End Class
