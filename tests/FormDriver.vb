@@ -35,6 +35,13 @@ Public Class StandIn
         transmitter.BeginErrorReadLine()
     End Sub
 
+    ''' <summary>Writes bytes on the stand-in's end, as a transmitter would send them.</summary>
+    Public Sub Send(ParamArray bytes() As Byte)
+        Using stream As New FileStream(Line, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
+            stream.Write(bytes, 0, bytes.Length)
+        End Using
+    End Sub
+
     Public Function Took(request As String) As Boolean
         SyncLock Requests
             Return Requests.Contains(request)

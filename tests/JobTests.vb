@@ -139,7 +139,7 @@ Public Class JobTests
             line.Transmitter.WaitForExit()
             ' Should the wait have no end, this late answer ends it, and the time fails the test.
             Dim lateAnswer As Threading.Tasks.Task = Threading.Tasks.Task.Delay(8000).ContinueWith(
-                Sub() File.WriteAllBytes(line.Line, {&H24, &H4D, &H3E, 0, 22, 22}))
+                Sub() line.Send(&H24, &H4D, &H3E, 0, 22, 22))
             Dim clicked As Date = Date.Now
             form.btnLoadDefault.PerformClick()
             Assert.True(Date.Now < clicked.AddSeconds(5), "Load Defaults did not return")

@@ -10,9 +10,7 @@ Public Class ParserTests
         Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             Pump(Function() form.labPacketCrc.Text = "0" AndAlso CInt(form.labPacketReceiv.Text) > 0)
-            Using transmitter As New FileStream(line.Line, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
-                transmitter.Write({&H24, &H4D, direction, 5, 11, 9, 9, 9, 100, 1, checksum}, 0, 11)
-            End Using
+            line.Send(&H24, &H4D, direction, 5, 11, 9, 9, 9, 100, 1, checksum)
             Pump(Function() form.labPacketCrc.Text = "1")
             Assert.Equal({1, 2, 3}, DatasetConfig.TX_ID)
             Assert.False(DatasetConfig.IS_CALIB)
@@ -28,9 +26,7 @@ Public Class ParserTests
         Using line As New StandIn()
             Dim form As Form1 = Connect(line)
             Pump(Function() CInt(form.labPacketReceiv.Text) > 0)
-            Using transmitter As New FileStream(line.Line, FileMode.Open, FileAccess.Write, FileShare.ReadWrite, 1)
-                transmitter.Write({&H24, &H4D, &H3E, 14, 13, 4, 0, 0, 0, 0, 0, 0, 0, 100, 0, 100, 100, 0, 0, 99}, 0, 20)
-            End Using
+            line.Send(&H24, &H4D, &H3E, 14, 13, 4, 0, 0, 0, 0, 0, 0, 0, 100, 0, 100, 100, 0, 0, 99)
             Pump(Function() form.btnSerialPortConnect.Text = "Connect")
             Assert.Equal({"Error reading COM port"}, Dialogs)
             Assert.False(form.btnReadSettings.Enabled)
