@@ -609,7 +609,7 @@ Public Class Form1
         ' packet is 8 bytes. With RcStatus 1 and state 1, the checksum is 2 Xor 16 Xor 1 Xor 1 =
         ' 18.
         OutBuf(3) = 2
-        OutBuf(4) = 16
+        OutBuf(4) = RC_CALIBRATION
 
         OutBuf(5) = RcStatus
         index += 1
