@@ -274,14 +274,14 @@ Public Class Form1
 
                     Select Case c_state
                         Case IDLE
-                            c_state = If(c = &H24S, HEADER_START, IDLE)
+                            c_state = If(c = &H24, HEADER_START, IDLE)
                         Case HEADER_START
-                            c_state = If(c = &H4DS, HEADER_M, IDLE)
+                            c_state = If(c = &H4D, HEADER_M, IDLE)
                         Case HEADER_M
-                            If c = &H21S Then
+                            If c = &H21 Then
                                 'Ricevuto errore
                                 c_state = HEADER_ERR
-                            ElseIf c = &H3ES Then
+                            ElseIf c = &H3E Then
                                 c_state = HEADER_ARROW
                             Else
                                 c_state = IDLE
