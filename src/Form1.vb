@@ -454,33 +454,33 @@ Public Class Form1
             ' BitConverter order, then DUAL, EXPO, EPL, EPH, SUBTRIM and REVERS. That is 14 bytes
             ' in all.
             Case RC_DSCHANNELS
-                Dim temp As Byte = inBuf(offset)
+                Dim channel As Byte = inBuf(offset)
                 'Response cmd to get the DatasetChannels
 
                 offset += 1
-                DatasetChannels(temp).ICN = inBuf(offset)
+                DatasetChannels(channel).ICN = inBuf(offset)
                 offset += 1
-                DatasetChannels(temp).MIN = BitConverter.ToUInt16(inBuf, offset)
+                DatasetChannels(channel).MIN = BitConverter.ToUInt16(inBuf, offset)
                 offset += 2
-                DatasetChannels(temp).MID = BitConverter.ToUInt16(inBuf, offset)
+                DatasetChannels(channel).MID = BitConverter.ToUInt16(inBuf, offset)
                 offset += 2
-                DatasetChannels(temp).MAX = BitConverter.ToUInt16(inBuf, offset)
+                DatasetChannels(channel).MAX = BitConverter.ToUInt16(inBuf, offset)
                 offset += 2
-                DatasetChannels(temp).DUAL = inBuf(offset)
+                DatasetChannels(channel).DUAL = inBuf(offset)
                 offset += 1
-                DatasetChannels(temp).EXPO = inBuf(offset)
+                DatasetChannels(channel).EXPO = inBuf(offset)
                 offset += 1
-                DatasetChannels(temp).EPL = inBuf(offset)
+                DatasetChannels(channel).EPL = inBuf(offset)
                 offset += 1
-                DatasetChannels(temp).EPH = inBuf(offset)
+                DatasetChannels(channel).EPH = inBuf(offset)
                 offset += 1
-                DatasetChannels(temp).SUBTRIM = inBuf(offset)
+                DatasetChannels(channel).SUBTRIM = inBuf(offset)
                 offset += 1
-                DatasetChannels(temp).REVERS = inBuf(offset)
+                DatasetChannels(channel).REVERS = inBuf(offset)
 
                 ' The channels arrive as four packets. The receive counter counts the whole set
                 ' once, on the packet for channel 3.
-                If temp = 3 Then
+                If channel = 3 Then
                     serial_packet_rx_count += 1
                 End If
             Case RC_RESET_CONF
