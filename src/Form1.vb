@@ -39,8 +39,8 @@ Public Class Form1
     Dim bUpdate As Boolean = False
     Dim barUpdate As Boolean = False
     Dim bStartConnected As Byte = 0
-    Dim iSerialSpeeds As Integer = 19200
-    Dim iRefreshIntervals As Short = 50
+    Dim iSerialSpeed As Integer = 19200
+    Dim iRefreshInterval As Short = 50
 
     Const RC_IDENT As Byte = 10
     Const RC_CONFIG As Byte = 11
@@ -86,7 +86,7 @@ Public Class Form1
         serialPort.ReadTimeout = 500
 
         SerialPortsEnumerate()
-        TimerRefresh.Interval = iRefreshIntervals
+        TimerRefresh.Interval = iRefreshInterval
 
         ' Enabling and then stopping the timer leaves it idle until a connection is made.
         TimerRefresh.Enabled = True
@@ -154,7 +154,7 @@ Public Class Form1
                 Exit Sub
             End If
             serialPort.PortName = cbSerialPort.Text
-            serialPort.BaudRate = iSerialSpeeds
+            serialPort.BaudRate = iSerialSpeed
             Try
                 serialPort.Open()
             Catch ' error opening the serial port
