@@ -614,7 +614,7 @@ Public Class Form1
         OutBuf(5) = RcStatus
         index += 1
 
-        SerialTemp = BitConverter.GetBytes(CShort(calibState))
+        SerialTemp = BitConverter.GetBytes(calibState)
         index += 1
         OutBuf(6) = SerialTemp(0)
 
@@ -753,7 +753,7 @@ Public Class Form1
             controlLab(j).ForeColor = Color.White
             controlLab(j).BackColor = Color.Transparent
             ' controlLoc gives each header's x offset, and k shifts all of them by 10 pixels.
-            controlLab(j).Location = (New System.Drawing.Point(controlLoc(j) + k, i))
+            controlLab(j).Location = New System.Drawing.Point(controlLoc(j) + k, i)
             controlLab(j).Font = New Font("Courier New", 9)
             Panel1.Controls.Add(controlLab(j))
         Next
@@ -762,7 +762,7 @@ Public Class Form1
         For j = 0 To 3
             rc(j) = New FalconControl
             rc(j).labName.Text = chanName(j)
-            rc(j).Location = (New System.Drawing.Point(10, i))
+            rc(j).Location = New System.Drawing.Point(10, i)
             rc(j).labName.Font = New Font("Courier New", 9)
             ' The throttle row has no DUAL or EXPO setting.
             If j = 0 Then
