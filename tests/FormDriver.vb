@@ -22,17 +22,17 @@ Public Class StandIn
         Pump(Function() File.Exists(Port) AndAlso File.Exists(Line))
         If Not answering Then Return
         Dim exe As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "FalconTx.exe")
-        transmitter = New Process()
-        transmitter.StartInfo = New ProcessStartInfo("mono", $"""{exe}"" {Line} {args}") With {
+        Transmitter = New Process()
+        Transmitter.StartInfo = New ProcessStartInfo("mono", $"""{exe}"" {Line} {args}") With {
             .UseShellExecute = False, .RedirectStandardError = True}
-        AddHandler transmitter.ErrorDataReceived, Sub(s, e)
+        AddHandler Transmitter.ErrorDataReceived, Sub(s, e)
                                                       If e.Data Is Nothing Then Return
                                                       SyncLock Requests
                                                           Requests.Add(e.Data)
                                                       End SyncLock
                                                   End Sub
-        transmitter.Start()
-        transmitter.BeginErrorReadLine()
+        Transmitter.Start()
+        Transmitter.BeginErrorReadLine()
     End Sub
 
     ''' <summary>Writes bytes on the stand-in's end, as a transmitter would send them.</summary>
@@ -49,7 +49,7 @@ Public Class StandIn
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If transmitter IsNot Nothing AndAlso Not transmitter.HasExited Then transmitter.Kill()
+        If Transmitter IsNot Nothing AndAlso Not Transmitter.HasExited Then Transmitter.Kill()
         pair.Kill()
         pair.WaitForExit()
     End Sub
